@@ -8,7 +8,7 @@ Module Program
     Private Declare Auto Function SetForegroundWindow Lib "USER32.DLL" (ByVal hWnd As IntPtr) As Boolean
     Private Const SW_NORMAL As Integer = 1
     '起動フォームを探す
-    Public Declare Auto Function FindWindow Lib "user32.dll" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Public Declare Auto Function FindWindow Lib "user32.dll" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpClassName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpWindowName As String) As IntPtr
     ''' <summary>
     ''' アプリケーションのメイン エントリ ポイントです。
     ''' </summary>
