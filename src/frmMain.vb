@@ -58,12 +58,16 @@ Public Class frmMain
                 retAppPosition.AppPos.Y = br.ReadInt32()
                 retAppPosition.Width = br.ReadInt32()
                 retAppPosition.Height = br.ReadInt32()
+                Me.StartPosition = FormStartPosition.Manual
+                Me.Location = retAppPosition.AppPos
+                Me.Size = New Size(retAppPosition.Width, retAppPosition.Height)
 
                 fs.Close()
             Catch ex As Exception
                 ' A missing or truncated field throws EndOfStreamException, and the form then
                 ' opens centered.
                 Me.StartPosition = FormStartPosition.CenterScreen
+                If fs IsNot Nothing Then fs.Close()
             End Try
         End If
 
@@ -100,6 +104,7 @@ Public Class frmMain
                 fs.Close()
             Catch ex As Exception
                 Me.txtLogFilePath.Text = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) + "\ネットワークに接続しているパソコン名とIPアドレスの一覧を表示"
+                If fs IsNot Nothing Then fs.Close()
             End Try
         Else
             Me.txtLogFilePath.Text = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) + "\ネットワークに接続しているパソコン名とIPアドレスの一覧を表示"
