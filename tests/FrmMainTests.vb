@@ -82,11 +82,12 @@ Public Class FrmMainTests
     <Fact>
     Public Sub SecondStartEndsWithoutASecondWindow()
         Open()
-        Dim exe As String = GetType(frmMain).Assembly.Location
+        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NetWorkIP.exe")
         Using p As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
             Dim ended As Boolean = p.WaitForExit(60000)
             If Not ended Then p.Kill()
             Assert.True(ended, "the second start kept running")
+            Assert.Equal(0, p.ExitCode)
         End Using
     End Sub
 
@@ -157,14 +158,15 @@ Public Class FrmMainTests
         f.txtLogFilePath.Text = tempDir
         f.SetdgvComputerList(Scan(A1))
         f.SetdgvComputerList(Scan(B1))
-        Dim text As String = File.ReadAllText(Path.Combine(tempDir, "Log", Date.Now.ToString("yyyyMMdd") & ".txt"), Encoding.GetEncoding("shift_jis"))
+        Dim logFile As String = Path.Combine(tempDir, "Log", Date.Now.ToString("yyyyMMdd") & ".txt")
+        Dim text As String = Encoding.GetEncoding("shift_jis").GetString(File.ReadAllBytes(logFile))
         Assert.Matches("コンピューター名：PC-A[^\n]*がログインしています。\r\n", text)
         Assert.Matches("コンピューター名：PC-B[^\n]*がログインしました。\r\n", text)
         Assert.Matches("コンピューター名：PC-A[^\n]*がログアウトしました。\r\n", text)
 
         f.chkWriteLog.Checked = False
         f.SetdgvComputerList(Scan(A1))
-        Assert.Equal(text, File.ReadAllText(Path.Combine(tempDir, "Log", Date.Now.ToString("yyyyMMdd") & ".txt"), Encoding.GetEncoding("shift_jis")))
+        Assert.Equal(text, Encoding.GetEncoding("shift_jis").GetString(File.ReadAllBytes(logFile)))
     End Sub
 
     ' ---- jobs 5 and 9: the dialogs ----
