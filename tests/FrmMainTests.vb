@@ -14,6 +14,7 @@ Public Class FrmMainTests
 
     Private Const AppName As String = "ネットワークに接続しているパソコン名とIPアドレスの一覧を表示"
     Private Shared ReadOnly AppDir As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/" & AppName & "/"
+    Private Shared ReadOnly DefaultLogFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\" & AppName
     Private Shared ReadOnly ShortcutPath As String = "/" & AppName & ".lnk"
     Private ReadOnly forms As New List(Of frmMain)
     Private ReadOnly tempDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
@@ -178,7 +179,7 @@ Public Class FrmMainTests
         f.txtLogFilePath.Text = tempDir
         AnswerDialog("")
         f.btnLogFilePath.PerformClick()
-        Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\" & AppName, f.txtLogFilePath.Text)
+        Assert.Equal(DefaultLogFolder, f.txtLogFilePath.Text)
     End Sub
 
     <Fact>
@@ -310,7 +311,7 @@ Public Class FrmMainTests
         ' A short file gives the default log folder.
         File.WriteAllBytes(AppDir & "SettingSerial.dat", New Byte() {1, 0, 1})
         f = Open()
-        Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\" & AppName, f.txtLogFilePath.Text)
+        Assert.Equal(DefaultLogFolder, f.txtLogFilePath.Text)
     End Sub
 
     <Fact>
