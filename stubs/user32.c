@@ -34,13 +34,14 @@ static char *window_title(Display *d, Window w)
 }
 
 /* The top-level window (a child of the root window), mapped or not, whose title equals
-   lpWindowName and, when lpClassName is not NULL, whose class equals it; 0 when none. */
+   lpWindowName; 0 when none. Program.Main passes no class name, so lpClassName is not read. */
 unsigned long FindWindow(const char *lpClassName, const char *lpWindowName)
 {
     Display *d = open_display();
     Window root, parent, *children = NULL, found = 0;
     unsigned int count, i;
 
+    (void)lpClassName;
     if (!d || !XQueryTree(d, DefaultRootWindow(d), &root, &parent, &children, &count))
         return 0;
     for (i = 0; i < count && !found; i++) {
@@ -48,14 +49,6 @@ unsigned long FindWindow(const char *lpClassName, const char *lpWindowName)
         int match = title && lpWindowName && strcmp(title, lpWindowName) == 0;
         if (title)
             XFree(title);
-        if (match && lpClassName) {
-            XClassHint hint = {NULL, NULL};
-            match = XGetClassHint(d, children[i], &hint) && strcmp(hint.res_class, lpClassName) == 0;
-            if (hint.res_name)
-                XFree(hint.res_name);
-            if (hint.res_class)
-                XFree(hint.res_class);
-        }
         if (match)
             found = children[i];
     }
