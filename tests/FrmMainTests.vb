@@ -6,7 +6,7 @@ Imports NetWorkIP
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The jobs of frmMain, run through the form as Program.Main opens it, under an X display and
+''' What frmMain does, run through the form as Program.Main opens it, under an X display and
 ''' with MONO_IOMAP=all as the README test command sets.
 ''' </summary>
 Public Class FrmMainTests
@@ -78,7 +78,7 @@ Public Class FrmMainTests
     Private Shared ReadOnly A1 As String() = Pc("WORKGROUP", "PC-A", "192.0.2.1", "2001:db8::1", "02-00-00-00-00-01")
     Private Shared ReadOnly B1 As String() = Pc("WORKGROUP", "PC-B", "192.0.2.2", "2001:db8::2", "02-00-00-00-00-02")
 
-    ' ---- job 1: start ----
+    ' ---- start ----
 
     <Fact>
     Public Sub SecondStartEndsWithoutASecondWindow()
@@ -92,7 +92,7 @@ Public Class FrmMainTests
         End Using
     End Sub
 
-    ' ---- jobs 2 and 3: the list and the connection log ----
+    ' ---- the list and the connection log ----
 
     <Fact>
     Public Sub FirstFillListsEveryComputerAsLoggedIn()
@@ -150,7 +150,7 @@ Public Class FrmMainTests
         Assert.Equal("", f.richTxtLog.Text)
     End Sub
 
-    ' ---- job 4: the log file ----
+    ' ---- the log file ----
 
     <Fact>
     Public Sub LogLinesAreAppendedInShiftJis()
@@ -170,7 +170,7 @@ Public Class FrmMainTests
         Assert.Equal(text, Encoding.GetEncoding("shift_jis").GetString(File.ReadAllBytes(logFile)))
     End Sub
 
-    ' ---- jobs 5 and 9: the dialogs ----
+    ' ---- the dialogs ----
 
     <Fact>
     Public Sub ChooseLogFolderTakesTheChosenFolder()
@@ -192,7 +192,7 @@ Public Class FrmMainTests
         Assert.Equal(String.Join(vbTab, A1) & vbCrLf & String.Join(vbTab, B1), File.ReadAllText(exported))
     End Sub
 
-    ' ---- jobs 6 to 8 and 10: the log folder and the clipboard ----
+    ' ---- the log folder and the clipboard ----
 
     <Fact>
     Public Sub OpenLogFolderCreatesItFirst()
@@ -235,7 +235,7 @@ Public Class FrmMainTests
         Assert.Contains("PC-A", Clipboard.GetText())
     End Sub
 
-    ' ---- jobs 11 to 13: on top and the tray ----
+    ' ---- on top and the tray ----
 
     <Fact>
     Public Sub KeepOnTopFollowsItsBox()
@@ -278,7 +278,7 @@ Public Class FrmMainTests
         Assert.True(f.ShowInTaskbar)
     End Sub
 
-    ' ---- jobs 14 to 16: what closing keeps ----
+    ' ---- what closing keeps ----
 
     <Fact>
     Public Sub StartupShortcutIsMadeAndRemovedAtClose()
@@ -333,7 +333,7 @@ Public Class FrmMainTests
         Assert.NotEqual(New Point(40, 30), f.Location)
     End Sub
 
-    ' ---- jobs 17 and 18: the panels ----
+    ' ---- the panels ----
 
     <Fact>
     Public Sub PanelsFoldAndUnfold()
