@@ -150,9 +150,7 @@ Public Class frmMain
 
             If IsThreadStart = False Then
                 IsThreadStart = True
-                Dim resultArray As New ArrayList
-
-                Dim dgvList As New ArrayList
+                Dim dgvList As ArrayList
                 'dgvに表示するIPアドレスリストを取得
                 dgvList = Me.GetdgvComputerList
                 ' Invoke waits until SetdgvComputerList has run on the UI thread, which owns the
@@ -181,7 +179,7 @@ Public Class frmMain
         End If
 
         'コンピューターリストへ取り込むイメージの文字列へ取り込む
-        Dim array(5) As String
+        Dim array() As String
 
         ' インデックスは 0 から始まるのです。
 
@@ -310,7 +308,7 @@ Public Class frmMain
 
         For Each array In computerDGVList
             ' Only the five data columns are filled. The button column shows its column text.
-            dgvComputerList.Rows.Add(New Object() {array(0), array(1), array(2), array(3), array(4)})
+            dgvComputerList.Rows.Add(New Object() {array(E_COMPUTER_INFO.Domein), array(E_COMPUTER_INFO.ComputerName), array(E_COMPUTER_INFO.IPAdrressV4), array(E_COMPUTER_INFO.IPAdrressV6), array(E_COMPUTER_INFO.MacAdrress)})
         Next
 
         lblPCCnt.Text = "接続台数：" + dgvComputerList.RowCount.ToString + "台"
@@ -329,10 +327,10 @@ Public Class frmMain
         Dim result As New ArrayList
 
         '①LAN内のコンピューター一覧を取得
-        Dim computerList As New ArrayList
+        Dim computerList As ArrayList
         computerList = CommonUtil.Net.GetLanComputerList
 
-        Dim selectArray(2) As System.DirectoryServices.DirectoryEntry
+        Dim selectArray() As System.DirectoryServices.DirectoryEntry
         Dim setArray() As String
         ' Each element is used as a DirectoryEntry array, with index 0 as the group and index 1 as
         ' the computer.
@@ -535,7 +533,7 @@ Public Class frmMain
                 ' Encoding.Default is the system ANSI code page.
                 writer = New StreamWriter(sfdNetConect.FileName, False, Encoding.Default)
                 For iRows = 0 To dgvComputerList.Rows.Count - 1
-                    objDr = CType(dgvComputerList.Rows(iRows), DataGridViewRow)
+                    objDr = dgvComputerList.Rows(iRows)
                     ' Cells.Count - 2 leaves out the last, button column. Tabs go only between
                     ' columns, and CRLF only between rows, so the file has no trailing newline.
                     For iCols = 0 To objDr.Cells.Count - 2
